@@ -30,8 +30,8 @@ Partial Class Main
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
         Me.T1 = New System.Windows.Forms.TreeView()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.cmEdit = New System.Windows.Forms.ToolStripTextBox()
-        Me.cmNoRobot = New System.Windows.Forms.ToolStripTextBox()
+        Me.cmEdit = New System.Windows.Forms.ToolStripMenuItem()
+        Me.cmNoRobot = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.txFilter = New System.Windows.Forms.TextBox()
@@ -146,7 +146,7 @@ Partial Class Main
         '
         Me.SplitContainer2.Panel2.Controls.Add(Me.TableLayoutPanel2)
         Me.SplitContainer2.Size = New System.Drawing.Size(217, 572)
-        Me.SplitContainer2.SplitterDistance = 541
+        Me.SplitContainer2.SplitterDistance = 539
         Me.SplitContainer2.TabIndex = 0
         '
         'T1
@@ -171,9 +171,7 @@ Partial Class Main
         'cmEdit
         '
         Me.cmEdit.BackColor = System.Drawing.SystemColors.Menu
-        Me.cmEdit.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.cmEdit.Name = "cmEdit"
-        Me.cmEdit.ReadOnly = True
         Me.cmEdit.Size = New System.Drawing.Size(100, 14)
         Me.cmEdit.Text = "Edit"
         Me.cmEdit.ToolTipText = "Редактировать файл"
@@ -181,9 +179,7 @@ Partial Class Main
         'cmNoRobot
         '
         Me.cmNoRobot.BackColor = System.Drawing.SystemColors.Menu
-        Me.cmNoRobot.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.cmNoRobot.Name = "cmNoRobot"
-        Me.cmNoRobot.ReadOnly = True
         Me.cmNoRobot.Size = New System.Drawing.Size(100, 14)
         Me.cmNoRobot.Text = "NoIndex"
         Me.cmNoRobot.ToolTipText = "Не индексировать в поисковых машинах"
@@ -224,7 +220,7 @@ Partial Class Main
         '
         Me.btOpen.Location = New System.Drawing.Point(58, 3)
         Me.btOpen.Name = "btOpen"
-        Me.btOpen.Size = New System.Drawing.Size(75, 21)
+        Me.btOpen.Size = New System.Drawing.Size(75, 23)
         Me.btOpen.TabIndex = 1
         Me.btOpen.Text = "OpenLocal"
         Me.btOpen.UseVisualStyleBackColor = True
@@ -489,6 +485,7 @@ Partial Class Main
         Me.ToolStrip1.Location = New System.Drawing.Point(3, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(143, 25)
+        Me.ToolStrip1.Stretch = True
         Me.ToolStrip1.TabIndex = 0
         '
         'ErrMsg
@@ -592,8 +589,8 @@ Partial Class Main
     Friend WithEvents btOpen As System.Windows.Forms.Button
     Friend WithEvents btCheckInet As System.Windows.Forms.Button
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents cmEdit As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents cmNoRobot As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents cmEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmNoRobot As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents T1 As System.Windows.Forms.TreeView
     Friend WithEvents SplitContainer7 As System.Windows.Forms.SplitContainer
     Friend WithEvents G2 As System.Windows.Forms.DataGridView

@@ -1,4 +1,5 @@
 Imports System.Threading
+Imports System.Text.RegularExpressions
 
 
 Public Class Main
@@ -23,8 +24,10 @@ Public Class Main
         myCursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
 
-        ' The root node's text is the full selected path, so FullPath of any node below it is an
-        ' absolute disk path. Preview, edit, upload and NoIndex all rely on this.
+        ' The root node's text is the full selected path and the tree joins node texts with this
+        ' system's directory separator, so FullPath of any node below it is an absolute disk path.
+        ' Preview, edit, upload and NoIndex all rely on this.
+        T1.PathSeparator = IO.Path.DirectorySeparatorChar
         GetDir(FolderBrowserDialog1.SelectedPath, T1.Nodes.Add(FolderBrowserDialog1.SelectedPath, FolderBrowserDialog1.SelectedPath, 0))
         Me.Cursor = myCursor
         btCheckLocal.Enabled = True
@@ -73,6 +76,78 @@ Public Class Main
 
     End Sub
 
+    ' Заголовок, тег keywords и его атрибут content; по ним страница и читается, и правится.
+    Private Const TitlePattern As String = "(<title[^>]*>)(.*?)(</title>)"
+    Private Const KeyPattern As String = "<meta\s[^>]*name\s*=\s*[""']?keywords\b[^>]*>"
+    Private Const ContentPattern As String = "(content\s*=\s*[""'])([^""']*)([""'])"
+    Private Const HeadPattern As String = "<head(\s[^>]*)?>"
+
+    Private Sub W1_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+        ' The page is read from the file that was loaded; a folder gives an empty analysis.
+        Dim Text As String = ""
+        If IO.File.Exists(e.Url.LocalPath) Then
+            Dim sr As New IO.StreamReader(e.Url.LocalPath)
+            Text = sr.ReadToEnd()
+            sr.Close()
+        End If
+
+        txTitle.Text = Regex.Match(Text, TitlePattern, RegexOptions.IgnoreCase Or RegexOptions.Singleline).Groups(2).Value
+        txKey.Text = Regex.Match(Regex.Match(Text, KeyPattern, RegexOptions.IgnoreCase).Value, ContentPattern, RegexOptions.IgnoreCase).Groups(2).Value
+
+        ' Ссылки, приведенные к полному адресу относительно страницы, как это делает браузер.
+        DT1.Clear()
+        Dim Link As Uri = Nothing
+        For Each M As Match In Regex.Matches(Text, "<a\s[^>]*href\s*=\s*(?:""([^""]*)""|'([^']*)'|([^\s>]+))", RegexOptions.IgnoreCase)
+            If Uri.TryCreate(e.Url, M.Groups(1).Value & M.Groups(2).Value & M.Groups(3).Value, Link) Then
+                DT1.Rows.Add(False, Link.ToString)
+            End If
+        Next
+
+        ' Слова текста страницы без тегов и их количество.
+        DT2.Clear()
+        DT2.BeginLoadData()
+        Dim Words As New Dictionary(Of String, OneWords)
+        For Each M As Match In Regex.Matches(System.Net.WebUtility.HtmlDecode(Regex.Replace(Text, "<[^>]*>", " ")), "[^\W\d_]+")
+            If Words.ContainsKey(M.Value) Then
+                Words(M.Value) = New OneWords(Words(M.Value).Num + 1, M.Value)
+            Else
+                Words.Add(M.Value, New OneWords(1, M.Value))
+            End If
+        Next
+        For Each OneWord As OneWords In Words.Values
+            DT2.Rows.Add(OneWord.Num, OneWord.Words)
+        Next
+        DT2.EndLoadData()
+    End Sub
+
+    Private Sub btSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If T1.SelectedNode Is Nothing OrElse Not T1.SelectedNode.ImageIndex = 1 Then
+            Exit Sub
+        End If
+
+        Dim sr As New IO.StreamReader(T1.SelectedNode.FullPath)
+        Dim Text As String = sr.ReadToEnd()
+        sr.Close()
+
+        ' Заменяется только текст заголовка и content тега keywords; чего нет, то добавляется в <head>.
+        If Regex.IsMatch(Text, TitlePattern, RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+            Text = Regex.Replace(Text, TitlePattern, Function(M) M.Groups(1).Value & txTitle.Text & M.Groups(3).Value, RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        Else
+            Text = Regex.Replace(Text, HeadPattern, Function(M) M.Value & "<title>" & txTitle.Text & "</title>", RegexOptions.IgnoreCase)
+        End If
+        If Regex.IsMatch(Text, KeyPattern, RegexOptions.IgnoreCase) Then
+            Text = Regex.Replace(Text, KeyPattern, Function(M) Regex.Replace(M.Value, ContentPattern, Function(C) C.Groups(1).Value & txKey.Text & C.Groups(3).Value, RegexOptions.IgnoreCase), RegexOptions.IgnoreCase)
+        Else
+            Text = Regex.Replace(Text, HeadPattern, Function(M) M.Value & "<meta name=""keywords"" content=""" & txKey.Text & """>", RegexOptions.IgnoreCase)
+        End If
+
+        Dim sw As New IO.StreamWriter(T1.SelectedNode.FullPath)
+        sw.Write(Text)
+        sw.Close()
+        ' Red marks a page changed here and not yet uploaded, as Edit does.
+        T1.SelectedNode.ForeColor = Color.Red
+    End Sub
+
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This lets the worker threads started from this form touch its controls without raising
@@ -117,7 +192,7 @@ Public Class Main
         Me.Cursor = Cursors.WaitCursor
         For Each DR As DataRow In DT1.Rows
             If DR("Link").ToString.StartsWith("file:///") Then
-                If IO.File.Exists(DR("Link").ToString.Replace("file:///", "")) Then
+                If IO.File.Exists(New Uri(DR("Link").ToString).LocalPath) Then
                     DR("Check") = True
                 End If
             End If
@@ -202,14 +277,14 @@ Public Class Main
 
         ListNoRobot.Clear()
 
-        ' Only lines starting with "Disallow:" are kept, with all spaces removed. The file is then
-        ' rewritten whole under a single "User-agent: *".
+        ' Only lines starting with "Disallow:" are kept, without the spaces around the path. The
+        ' file is then rewritten whole under a single "User-agent: *".
         If IO.File.Exists(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robot.txt")) Then
             ListNoRobotString = New System.IO.StreamReader(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robot.txt"))
             Do Until ListNoRobotString.EndOfStream
                 TempString = ListNoRobotString.ReadLine
                 If TempString.StartsWith("Disallow:") Then
-                    ListNoRobot.Add(TempString.Replace("Disallow:", "").Replace(" ", ""))
+                    ListNoRobot.Add(TempString.Replace("Disallow:", "").Trim())
                 End If
             Loop
             ListNoRobotString.Close()

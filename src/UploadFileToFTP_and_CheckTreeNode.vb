@@ -48,11 +48,10 @@ Friend Class UploadFileToFTP_and_CheckTreeNode
 
         Text = sr.ReadToEnd()
         sr.Close()
-        Dim myEncoder As New System.Text.ASCIIEncoding
+        Dim myEncoder As New System.Text.UTF8Encoding
         Dim Text_Byte() As Byte
 
-        ' ASCIIEncoding turns each non-ASCII character into '?', so only 7-bit text uploads
-        ' unchanged.
+        ' The text goes to the server in UTF-8, as the reader read it, Cyrillic included.
         Text_Byte = myEncoder.GetBytes(Text)
         Text = Nothing
 

@@ -14,8 +14,7 @@ Public Class Main
 
     Private Sub btOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btOpen.Click
         FolderBrowserDialog1.Description = "Выберите каталог с сайтом."
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath = "" Then
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK OrElse FolderBrowserDialog1.SelectedPath = "" Then
             Exit Sub
         End If
         Me.Text = Me.Text & FolderBrowserDialog1.SelectedPath
@@ -26,8 +25,9 @@ Public Class Main
 
         ' The root node's text is the full selected path and the tree joins node texts with this
         ' system's directory separator, so FullPath of any node below it is an absolute disk path.
-        ' Preview, edit, upload and NoIndex all rely on this.
+        ' Preview, edit, upload and NoIndex all rely on this, and on the tree holding only this site.
         T1.PathSeparator = IO.Path.DirectorySeparatorChar
+        T1.Nodes.Clear()
         GetDir(FolderBrowserDialog1.SelectedPath, T1.Nodes.Add(FolderBrowserDialog1.SelectedPath, FolderBrowserDialog1.SelectedPath, 0))
         Me.Cursor = myCursor
         btCheckLocal.Enabled = True
@@ -279,8 +279,8 @@ Public Class Main
 
         ' Only lines starting with "Disallow:" are kept, without the spaces around the path. The
         ' file is then rewritten whole under a single "User-agent: *".
-        If IO.File.Exists(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robot.txt")) Then
-            ListNoRobotString = New System.IO.StreamReader(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robot.txt"))
+        If IO.File.Exists(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt")) Then
+            ListNoRobotString = New System.IO.StreamReader(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt"))
             Do Until ListNoRobotString.EndOfStream
                 TempString = ListNoRobotString.ReadLine
                 If TempString.StartsWith("Disallow:") Then
@@ -293,7 +293,7 @@ Public Class Main
         If Not ListNoRobot.Contains(T1.SelectedNode.FullPath.Replace(FolderBrowserDialog1.SelectedPath, "").Replace("\", "/")) Then
             ListNoRobot.Add(T1.SelectedNode.FullPath.Replace(FolderBrowserDialog1.SelectedPath, ""))
         End If
-        ListNoRobotFile = New System.IO.StreamWriter(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robot.txt"))
+        ListNoRobotFile = New System.IO.StreamWriter(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt"))
         ListNoRobotFile.WriteLine("User-agent: *")
 
         For Each Element As String In ListNoRobot
@@ -340,7 +340,7 @@ Public Class Main
         myCursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
 
-        Dim TempUp As UploadFileToFTP_and_CheckTreeNode = New UploadFileToFTP_and_CheckTreeNode(Me, IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robot.txt"), FolderBrowserDialog1.SelectedPath)
+        Dim TempUp As UploadFileToFTP_and_CheckTreeNode = New UploadFileToFTP_and_CheckTreeNode(Me, IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt"), FolderBrowserDialog1.SelectedPath)
         Dim TempThread As Thread = New Thread(AddressOf TempUp.GO)
         TempThread.Start()
 
@@ -358,8 +358,8 @@ Public Class Main
     End Structure
 
     Private Sub CopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
-        ' Cell 1 is the Word column, because Kol was added first.
-        Clipboard.SetText(G2.CurrentRow.Cells(1).Value.ToString)
+        ' Cell 1 is the Word column, because Kol was added first. An empty grid has no current row.
+        If G2.CurrentRow IsNot Nothing Then Clipboard.SetText(G2.CurrentRow.Cells(1).Value.ToString)
     End Sub
 
 

@@ -43,11 +43,18 @@ Friend Class UploadFileToFTP_and_CheckTreeNode
 
     Public Sub GO()
         'Получим текст на загрузку
-        Dim sr As New IO.StreamReader(a_LocalFileName)
         Dim Text As String
-
-        Text = sr.ReadToEnd()
-        sr.Close()
+        Try
+            Dim sr As New IO.StreamReader(a_LocalFileName)
+            Text = sr.ReadToEnd()
+            sr.Close()
+        Catch ex As Exception
+            ' A missing file (robots.txt before any NoIndex) is reported like the other errors.
+            ErrMessage = ex.Message
+            Dim x As New MethodInvoker(AddressOf ModifyWindowsFormErr)
+            x.Invoke()
+            Exit Sub
+        End Try
         Dim myEncoder As New System.Text.UTF8Encoding
         Dim Text_Byte() As Byte
 
@@ -60,7 +67,7 @@ Friend Class UploadFileToFTP_and_CheckTreeNode
         Dim FTP_Login As String
         Dim FTP_Password As String
         Dim FTP_Timeout As Integer
-        Using RegistryKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE", True)
+        Using RegistryKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE")
             Using SettingsKey As Microsoft.Win32.RegistryKey = RegistryKey.OpenSubKey("ZENLAVEL")
                 ' Without the settings key, nothing is uploaded and the form shows the error.
                 If SettingsKey Is Nothing Then
@@ -73,7 +80,7 @@ Friend Class UploadFileToFTP_and_CheckTreeNode
                 End If
                 FTP_Server = CStr(SettingsKey.GetValue("FTP_Server", ""))
                 FTP_Login = CStr(SettingsKey.GetValue("FTP_Login", ""))
-                FTP_Timeout = CInt(SettingsKey.GetValue("FTP_Timeout", "")) : 'В секундах
+                FTP_Timeout = CInt(SettingsKey.GetValue("FTP_Timeout", 30)) : 'В секундах
                 FTP_Password = Crypt.UnSecurePass16(DirectCast(SettingsKey.GetValue("FTP_Password"), Byte()))
             End Using
         End Using
@@ -89,10 +96,9 @@ Friend Class UploadFileToFTP_and_CheckTreeNode
             FTPRequest.Credentials = New NetworkCredential(FTP_Login, FTP_Password)
             FTPRequest.Method = WebRequestMethods.Ftp.UploadFile
             'Сохраняем текст в файл на ФТП
-            Dim Stream As IO.Stream
-            Stream = FTPRequest.GetRequestStream
-            Stream.Write(Text_Byte, 0, Text_Byte.Length)
-            Stream.Close()
+            Using Stream As IO.Stream = FTPRequest.GetRequestStream
+                Stream.Write(Text_Byte, 0, Text_Byte.Length)
+            End Using
         Catch ex As Exception
             ErrMessage = ex.Message
             Dim x As New MethodInvoker(AddressOf ModifyWindowsFormErr)

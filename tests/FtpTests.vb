@@ -66,7 +66,7 @@ Public Class FtpTests
         Try
             Dim Root As String = NewFolder()
             Page(Root, "sub/b.htm", "<html><body>Привет, мир</body></html>")
-            Page(Root, "robot.txt", "User-agent: *" & vbLf)
+            Page(Root, "robots.txt", "User-agent: *" & vbLf)
             Dim Form As Main = OpenSite(Root)
             SetFTP(Form, "127.0.0.1:" & Port, "secret")
             Form.T1.SelectedNode = Form.T1.Nodes(0).Nodes("sub").Nodes("b.htm")
@@ -79,8 +79,8 @@ Public Class FtpTests
             Assert.Equal("", Form.ErrMsg.Text)
 
             Form.btViewLog.PerformClick()
-            Assert.True(WaitFor(Function() File.Exists(Path.Combine(Served, "robot.txt")) AndAlso File.ReadAllText(Path.Combine(Served, "robot.txt")) <> ""))
-            Assert.Equal("User-agent: *" & vbLf, File.ReadAllText(Path.Combine(Served, "robot.txt")))
+            Assert.True(WaitFor(Function() File.Exists(Path.Combine(Served, "robots.txt")) AndAlso File.ReadAllText(Path.Combine(Served, "robots.txt")) <> ""))
+            Assert.Equal("User-agent: *" & vbLf, File.ReadAllText(Path.Combine(Served, "robots.txt")))
         Finally
             Ftp.Kill()
         End Try
@@ -97,7 +97,12 @@ Public Class FtpTests
             Dim Form As Main = OpenSite(Root)
             Form.T1.SelectedNode = Form.T1.Nodes(0).Nodes("a.htm")
 
+            Form.btViewLog.PerformClick()
+            Assert.True(WaitFor(Function() Form.ErrMsg.Text <> ""))
+            Assert.Contains("robots.txt", Form.ErrMsg.Text)
+
             ForgetSettings()
+            Form.ErrMsg.Text = ""
             Form.btSaveFTP.PerformClick()
             Assert.True(WaitFor(Function() Form.ErrMsg.Text <> ""))
             Assert.Equal("Не установлены логин и пароль для доступа на FTP-сервер", Form.ErrMsg.Text)

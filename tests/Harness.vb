@@ -37,10 +37,9 @@ Module Harness
         Return T
     End Function
 
-    ''' <summary>The main form with the site at Root opened through OpenLocal and its folder dialog.</summary>
-    Function OpenSite(ByVal Root As String) As Main
-        Dim Form As New Main
-        Form.Show()
+    ''' <summary>The main form (a new one unless given) with the site at Root opened through OpenLocal and its folder dialog.</summary>
+    Function OpenSite(ByVal Root As String, Optional ByVal Form As Main = Nothing) As Main
+        If Form Is Nothing Then Form = New Main : Form.Show()
         Form.FolderBrowserDialog1.SelectedPath = Root
         Using OnDialog(Sub(Dialog) Dialog.AcceptButton.PerformClick())
             Form.btOpen.PerformClick()

@@ -44,6 +44,16 @@ Public Class MainTests
         Assert.Equal(0, Top.Nodes("sub").ImageIndex)
         Assert.Equal(1, Top.Nodes("sub").Nodes("c.html").ImageIndex)
         Assert.True({Form.btSave, Form.btSetFTP, Form.btSaveFTP, Form.btCheckLocal, Form.btCheckInet, Form.btViewLog}.All(Function(B) B.Enabled))
+
+        ' Cancel keeps the open site as it is; another folder replaces it.
+        Dim Title As String = Form.Text
+        Using OnDialog(Sub(Dialog) Dialog.CancelButton.PerformClick())
+            Form.btOpen.PerformClick()
+        End Using
+        Assert.Equal({Root, Title}, {Form.T1.Nodes.Cast(Of TreeNode).Single().Text, Form.Text})
+        Dim Other As String = NewFolder()
+        OpenSite(Other, Form)
+        Assert.Equal(Other, Form.T1.Nodes.Cast(Of TreeNode).Single().Text)
     End Sub
 
     <Fact>
@@ -128,14 +138,14 @@ Public Class MainTests
         Dim Root As String = NewFolder()
         Page(Root, "a.htm", Home)
         Page(Root, "sub/c d.htm", Home)
-        Page(Root, "robot.txt", "User-agent: *" & vbLf & "Disallow: /old page.htm" & vbLf)
+        Page(Root, "robots.txt", "User-agent: *" & vbLf & "Disallow: /old page.htm" & vbLf)
         Dim Form As Main = OpenSite(Root)
         For Each Node As TreeNode In {Form.T1.Nodes(0).Nodes("sub").Nodes("c d.htm"), Form.T1.Nodes(0).Nodes("a.htm"), Form.T1.Nodes(0).Nodes("sub").Nodes("c d.htm")}
             Form.T1.SelectedNode = Node
             Form.cmNoRobot.PerformClick()
         Next
 
-        Assert.Equal({"User-agent: *", "Disallow: /old page.htm", "Disallow: /sub/c d.htm", "Disallow: /a.htm"}, File.ReadAllLines(Path.Combine(Root, "robot.txt")))
+        Assert.Equal({"User-agent: *", "Disallow: /old page.htm", "Disallow: /sub/c d.htm", "Disallow: /a.htm"}, File.ReadAllLines(Path.Combine(Root, "robots.txt")))
     End Sub
 
     <Fact>
@@ -176,6 +186,7 @@ Public Class MainTests
         Dim Root As String = NewFolder()
         Page(Root, "a.htm", Home)
         Dim Form As Main = OpenSite(Root)
+        Form.CopyToolStripMenuItem.PerformClick()
         Form.T1.SelectedNode = Form.T1.Nodes(0).Nodes("a.htm")
         Form.G2.CurrentCell = Form.G2.Rows(1).Cells(0)
         Form.CopyToolStripMenuItem.PerformClick()

@@ -13,7 +13,7 @@ Public Class LoginFTP
                 txServer.Text = CStr(SettingsKey.GetValue("FTP_Server", ""))
                 txLogin.Text = CStr(SettingsKey.GetValue("FTP_Login", ""))
                 txPassword.Text = Crypt.UnSecurePass16(DirectCast(SettingsKey.GetValue("FTP_Password"), Byte()))
-                nuTimeout.Value = CInt(SettingsKey.GetValue("FTP_Timeout", "")) : 'В секундах
+                nuTimeout.Value = CInt(SettingsKey.GetValue("FTP_Timeout", 30)) : 'В секундах
             End Using
         End Using
     End Sub

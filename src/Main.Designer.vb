@@ -55,7 +55,7 @@ Partial Class Main
         Me.btSaveFTP = New System.Windows.Forms.Button()
         Me.btCheckLocal = New System.Windows.Forms.Button()
         Me.btCheckInet = New System.Windows.Forms.Button()
-        Me.btViewLog = New System.Windows.Forms.Button()
+        Me.btSaveIndex = New System.Windows.Forms.Button()
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.ErrMsg = New System.Windows.Forms.ToolStripLabel()
         Me.ProgressBar1 = New System.Windows.Forms.ToolStripProgressBar()
@@ -405,7 +405,7 @@ Partial Class Main
         Me.FlowLayoutPanel1.Controls.Add(Me.btSaveFTP)
         Me.FlowLayoutPanel1.Controls.Add(Me.btCheckLocal)
         Me.FlowLayoutPanel1.Controls.Add(Me.btCheckInet)
-        Me.FlowLayoutPanel1.Controls.Add(Me.btViewLog)
+        Me.FlowLayoutPanel1.Controls.Add(Me.btSaveIndex)
         Me.FlowLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FlowLayoutPanel1.Location = New System.Drawing.Point(0, 0)
         Me.FlowLayoutPanel1.Name = "FlowLayoutPanel1"
@@ -467,16 +467,16 @@ Partial Class Main
         Me.btCheckInet.Text = "CheckInet"
         Me.btCheckInet.UseVisualStyleBackColor = True
         '
-        'btViewLog
+        'btSaveIndex
         '
-        Me.btViewLog.Anchor = System.Windows.Forms.AnchorStyles.Bottom
-        Me.btViewLog.Enabled = False
-        Me.btViewLog.Location = New System.Drawing.Point(408, 3)
-        Me.btViewLog.Name = "btViewLog"
-        Me.btViewLog.Size = New System.Drawing.Size(75, 23)
-        Me.btViewLog.TabIndex = 9
-        Me.btViewLog.Text = "SaveIndex"
-        Me.btViewLog.UseVisualStyleBackColor = True
+        Me.btSaveIndex.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btSaveIndex.Enabled = False
+        Me.btSaveIndex.Location = New System.Drawing.Point(408, 3)
+        Me.btSaveIndex.Name = "btSaveIndex"
+        Me.btSaveIndex.Size = New System.Drawing.Size(75, 23)
+        Me.btSaveIndex.TabIndex = 9
+        Me.btSaveIndex.Text = "SaveIndex"
+        Me.btSaveIndex.UseVisualStyleBackColor = True
         '
         'ToolStrip1
         '
@@ -575,7 +575,7 @@ Partial Class Main
     Friend WithEvents W1 As System.Windows.Forms.WebBrowser
     Friend WithEvents G1 As System.Windows.Forms.DataGridView
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents btViewLog As System.Windows.Forms.Button
+    Friend WithEvents btSaveIndex As System.Windows.Forms.Button
     Friend WithEvents btSetFTP As System.Windows.Forms.Button
     Friend WithEvents btSaveFTP As System.Windows.Forms.Button
     Friend WithEvents btCheckLocal As System.Windows.Forms.Button

@@ -33,7 +33,7 @@ Public Class Main
         btCheckLocal.Enabled = True
         btCheckInet.Enabled = True
         btSave.Enabled = True
-        btViewLog.Enabled = True
+        btSaveIndex.Enabled = True
         btSaveFTP.Enabled = True
         btSetFTP.Enabled = True
 
@@ -335,7 +335,7 @@ Public Class Main
 
     End Sub
 
-    Private Sub btViewLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btViewLog.Click
+    Private Sub btSaveIndex_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSaveIndex.Click
         Dim myCursor As Cursor
         myCursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor

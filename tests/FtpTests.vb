@@ -78,7 +78,7 @@ Public Class FtpTests
             Assert.Equal("<html><body>Привет, мир</body></html>", File.ReadAllText(Path.Combine(Served, "sub/b.htm")))
             Assert.Equal("", Form.ErrMsg.Text)
 
-            Form.btViewLog.PerformClick()
+            Form.btSaveIndex.PerformClick()
             Assert.True(WaitFor(Function() File.Exists(Path.Combine(Served, "robots.txt")) AndAlso File.ReadAllText(Path.Combine(Served, "robots.txt")) <> ""))
             Assert.Equal("User-agent: *" & vbLf, File.ReadAllText(Path.Combine(Served, "robots.txt")))
         Finally
@@ -97,7 +97,7 @@ Public Class FtpTests
             Dim Form As Main = OpenSite(Root)
             Form.T1.SelectedNode = Form.T1.Nodes(0).Nodes("a.htm")
 
-            Form.btViewLog.PerformClick()
+            Form.btSaveIndex.PerformClick()
             Assert.True(WaitFor(Function() Form.ErrMsg.Text <> ""))
             Assert.Contains("robots.txt", Form.ErrMsg.Text)
 

@@ -43,7 +43,7 @@ Public Class MainTests
         Assert.Equal(1, Top.Nodes("a.htm").ImageIndex)
         Assert.Equal(0, Top.Nodes("sub").ImageIndex)
         Assert.Equal(1, Top.Nodes("sub").Nodes("c.html").ImageIndex)
-        Assert.True({Form.btSave, Form.btSetFTP, Form.btSaveFTP, Form.btCheckLocal, Form.btCheckInet, Form.btViewLog}.All(Function(B) B.Enabled))
+        Assert.True({Form.btSave, Form.btSetFTP, Form.btSaveFTP, Form.btCheckLocal, Form.btCheckInet, Form.btSaveIndex}.All(Function(B) B.Enabled))
 
         ' Cancel keeps the open site as it is; another folder replaces it.
         Dim Title As String = Form.Text

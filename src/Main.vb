@@ -41,13 +41,13 @@ Public Class Main
 
     Private Sub GetDir(ByVal StartPath As String, ByVal StartNode As TreeNode)
         Dim dirInfo As New System.IO.DirectoryInfo(StartPath)
-        Dim dir2 As IO.FileInfo
+        Dim fileInfo As IO.FileInfo
         ' Only files matching the filter (by default "*.htm*") are listed. Subfolders are always
         ' added, even when they hold no matching file.
-        For Each dir2 In dirInfo.GetFiles(txFilter.Text)
+        For Each fileInfo In dirInfo.GetFiles(txFilter.Text)
             ' Image index 1 marks a file node and 0 a folder. The context menu and the upload
             ' check test for index 1.
-            StartNode.Nodes.Add(dir2.Name, dir2.Name, 1)
+            StartNode.Nodes.Add(fileInfo.Name, fileInfo.Name, 1)
         Next
         Dim dir As IO.DirectoryInfo
         For Each dir In dirInfo.GetDirectories()
@@ -149,7 +149,7 @@ Public Class Main
     End Sub
 
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This lets the worker threads started from this form touch its controls without raising
         ' an exception.
         CheckForIllegalCrossThreadCalls = False
@@ -226,13 +226,13 @@ Public Class Main
         ProgressBar1.Visible = True
         Me.Refresh()
 
-        Dim TempSampl As List(Of OneProcess) = New List(Of OneProcess)
+        Dim ProcessList As List(Of OneProcess) = New List(Of OneProcess)
 
         For Each DR As DataRow In DT1.Rows
             If DR("Link").ToString.StartsWith("http://") Then
                 Dim CheckLinkClass As New CheckLink(New Uri(DR("Link").ToString), 10000)
                 Dim ProcessClass As New System.Threading.Thread(AddressOf CheckLinkClass.GoLink)
-                TempSampl.Add(New OneProcess(CheckLinkClass, ProcessClass, DR))
+                ProcessList.Add(New OneProcess(CheckLinkClass, ProcessClass, DR))
                 ProcessClass.Start()
             End If
         Next
@@ -246,13 +246,13 @@ Public Class Main
             Me.Refresh()
         Next
 
-        For Each OneProc As OneProcess In TempSampl
+        For Each OneProc As OneProcess In ProcessList
             If OneProc.Checklink.URL_IsPresent Then
                 OneProc.DataRow("Check") = True
             End If
         Next
 
-        TempSampl.Clear()
+        ProcessList.Clear()
         ProgressBar1.Visible = False
         ErrMsg.Text = ""
         Me.Cursor = myCursor
@@ -272,7 +272,7 @@ Public Class Main
 
         Dim ListNoRobot As New List(Of String)
         Dim ListNoRobotFile As System.IO.StreamWriter
-        Dim ListNoRobotString As System.IO.StreamReader
+        Dim ListNoRobotReader As System.IO.StreamReader
         Dim TempString As String
 
         ListNoRobot.Clear()
@@ -280,14 +280,14 @@ Public Class Main
         ' Only lines starting with "Disallow:" are kept, without the spaces around the path. The
         ' file is then rewritten whole under a single "User-agent: *".
         If IO.File.Exists(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt")) Then
-            ListNoRobotString = New System.IO.StreamReader(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt"))
-            Do Until ListNoRobotString.EndOfStream
-                TempString = ListNoRobotString.ReadLine
+            ListNoRobotReader = New System.IO.StreamReader(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "robots.txt"))
+            Do Until ListNoRobotReader.EndOfStream
+                TempString = ListNoRobotReader.ReadLine
                 If TempString.StartsWith("Disallow:") Then
                     ListNoRobot.Add(TempString.Replace("Disallow:", "").Trim())
                 End If
             Loop
-            ListNoRobotString.Close()
+            ListNoRobotReader.Close()
         End If
 
         If Not ListNoRobot.Contains(T1.SelectedNode.FullPath.Replace(FolderBrowserDialog1.SelectedPath, "").Replace("\", "/")) Then
@@ -307,8 +307,8 @@ Public Class Main
     End Sub
 
     Private Sub btSetFTP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSetFTP.Click
-        Dim IpFrom As New LoginFTP
-        IpFrom.ShowDialog()
+        Dim LoginForm As New LoginFTP
+        LoginForm.ShowDialog()
     End Sub
 
     Private Sub btSaveFTP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSaveFTP.Click

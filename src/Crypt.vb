@@ -29,12 +29,11 @@ Public Class Crypt
     Private Shared Function UnSecure(ByVal Rijndael As RijndaelManaged, ByVal SecureBytes() As Byte, ByVal IniVector As String, ByVal BlockSize As Integer) As String
 
         Dim DEcryptor As ICryptoTransform
-        Dim DEcryptedBytes() As Byte
         Dim IVbytes(Rijndael.BlockSize / 8 - 1) As Byte
         Dim PassBytes(Rijndael.BlockSize / 8 - 1) As Byte
         Dim KeyBytes(Rijndael.LegalKeySizes(0).MaxSize / 8 - 1) As Byte
         Dim TmpBytes() As Byte = GetKey(IniVector)
-        Dim i, j As Integer
+        Dim i As Integer
         Dim tChars() As Char
         Dim Unicode As UnicodeEncoding
         Dim Sm As String
@@ -80,7 +79,7 @@ Public Class Crypt
         Dim KeyBytes(Rijndael.LegalKeySizes(0).MaxSize / 8 - 1) As Byte
         Dim TmpBytes() As Byte
         Dim EnCryptor As ICryptoTransform
-        Dim i, j As Integer
+        Dim i As Integer
         Dim Unicode As UnicodeEncoding
 
         If Pass.Length > Rijndael.BlockSize / 8 Then Throw New Exception("Максимальная длина пароля " & CInt(Rijndael.BlockSize / 8).ToString & " символов.")
@@ -114,9 +113,8 @@ Public Class Crypt
     End Function
     Private Shared Function GetKey(ByVal InitString As String) As Byte()
         Dim Mb(1000) As Byte
-        Dim Unicode As New ASCIIEncoding
-        Dim Sb1 As Byte() = Unicode.GetBytes(InitString.Replace(" ", ""))
-        Dim sb As Byte
+        Dim Ascii As New ASCIIEncoding
+        Dim InitBytes As Byte() = Ascii.GetBytes(InitString.Replace(" ", ""))
         Dim KeyByteInt() As Byte
         Dim KeyString As String
         Dim sb2 As New System.Text.StringBuilder
@@ -124,7 +122,7 @@ Public Class Crypt
         Dim M As New Xml.XmlTextWriter(Ms, System.Text.Encoding.ASCII)
         Dim i As Integer
 
-        M.WriteBase64(Sb1, 0, Sb1.Length)
+        M.WriteBase64(InitBytes, 0, InitBytes.Length)
 
         M.Close()
         Ms.Close()

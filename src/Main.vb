@@ -358,8 +358,8 @@ Public Class Main
     End Structure
 
     Private Sub CopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
-        ' Cell 1 is the Word column, because Kol was added first. An empty grid has no current row.
-        If G2.CurrentRow IsNot Nothing Then Clipboard.SetText(G2.CurrentRow.Cells(1).Value.ToString)
+        ' An empty grid has no current row.
+        If G2.CurrentRow IsNot Nothing Then Clipboard.SetText(G2.CurrentRow.Cells("Word").Value.ToString)
     End Sub
 
 
